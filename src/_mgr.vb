@@ -12,6 +12,23 @@ Public Class C駒mgr
     Private line2() As sLine
     Private ignorePt As PointF
 
+    Public Sub New()
+        Dim i As Integer
+        ' 青と緑の二組。randObj はまだ無い
+        駒数 = 辺構成数 * 2
+        ReDim 駒(駒数 - 1)
+        ReDim 駒Zバッファ(駒数 - 1)
+        For i = 0 To 駒数 - 1
+            駒(i) = New C駒
+            駒Zバッファ(i) = i
+        Next i
+        org_bru_arr = New Brush() {Brushes.LightPink, Brushes.Khaki, Brushes.LightGreen, Brushes.LightSkyBlue, Brushes.Plum, _
+                                   Brushes.PeachPuff, Brushes.LightSalmon, Brushes.Gold, Brushes.Thistle, Brushes.LightCoral}
+        ' 一駒は最大で 辺構成数^2 マス、1マス3辺
+        ReDim line1(辺構成数 * 辺構成数 * 3 - 1)
+        ReDim line2(辺構成数 * 辺構成数 * 3 - 1)
+    End Sub
+
 #Region "(public)Main"
     Private Sub 駒Zバッファを最新にする(ByVal k As Integer)
         ' Removes k, shifts the rest down, and puts k last, which is the top. draw paints in
