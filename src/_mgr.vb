@@ -20,6 +20,7 @@ Public Class C駒mgr
         ReDim 駒Zバッファ(駒数 - 1)
         For i = 0 To 駒数 - 1
             駒(i) = New C駒
+            駒(i).path = New Drawing2D.GraphicsPath   '// 生成前に閉じても廃棄できるように空のパス
             駒Zバッファ(i) = i
         Next i
         org_bru_arr = New Brush() {Brushes.LightPink, Brushes.Khaki, Brushes.LightGreen, Brushes.LightSkyBlue, Brushes.Plum, _

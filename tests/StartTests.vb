@@ -30,6 +30,9 @@ Public Class StartTests
 
         f = ShowForm2()
         f.Close()
-        Assert.Equal(-1, AfterDialog().場面_flg)
+        g = AfterDialog()
+        Assert.Equal(-1, g.場面_flg)
+        ' Closing the window before any piece is made.
+        Run(g, "OnFormClosing", New FormClosingEventArgs(CloseReason.UserClosing, False))
     End Sub
 End Class
