@@ -292,7 +292,7 @@ Public Class Game
         t1 = Environment.TickCount And Integer.MaxValue
         ' Pads generation to at least 6 seconds with a countdown. Taking 2000 ms leaves n = 4.
         If t1 < t0 + 6000 Then
-            n = (t0 + 6000 - t1) / 1000
+            n = Math.Ceiling((t0 + 6000 - t1) / 1000)
             Do While n >= 1
                 Label2.Text = msg1 & " " & n
                 msec_sleep(1000)

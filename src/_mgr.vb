@@ -83,7 +83,7 @@ Public Class C駒mgr
         Call 陣地初期化()
         Call 陣地step1(seed1.ToString)
         Call 陣地step2(seed2.ToString)
-        Call 陣地を広げる計算(10000)
+        try_cnt = 陣地を広げる計算(10000)
         Dim hensu As Integer = 辺構成数
         For i = 0 To hensu - 1
             駒(i).path = Me.陣地から駒のpathを生成(i + 1) ' for 青
@@ -94,7 +94,7 @@ Public Class C駒mgr
         Call 陣地初期化()
         Call 陣地step1(seed1.ToString)
         Call 陣地step2(seed2.ToString)
-        Call 陣地を広げる計算(10000)
+        try_cnt += 陣地を広げる計算(10000)
         ' The second set is built on a fresh map and stored after the first hensu pieces, so
         ' pieces i and i+hensu carry the same region number.
         For i = 0 To hensu - 1
@@ -124,6 +124,8 @@ Public Class C駒mgr
                 r2 = r1.Clone
                 r2.Intersect(駒(j).path)
                 If Not r2.IsEmpty(Game.myGraphics) Then
+                    r2.Dispose()
+                    r1.Dispose()
                     Return True
                 End If
                 r2.Dispose()
@@ -641,6 +643,7 @@ Public Class C駒mgr
             g.DrawString(map_str1(陣地map(i, j)), my_f, my_fbr, px + (i * unit_x_px), py + m)
             m = n - m
         Next i
+        my_f.Dispose()
     End Sub
 
     Private Function map_str1(ByVal int1 As Integer) As String
