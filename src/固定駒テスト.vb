@@ -1,5 +1,3 @@
-Imports System.Windows.Forms.UserControl
-
 Enum 方向
     non = 0
     Right = 1
